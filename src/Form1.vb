@@ -342,9 +342,9 @@ A:
         If cmbRunConfigurations.Text = "Saved configurations" Then
             Exit Sub
         End If
-        ' FindString matches a prefix and ignores case, so the text "wo" picks the first item
-        ' starting with "Wo", such as "Work".
-        i = cmbRunConfigurations.FindString(cmbRunConfigurations.Text)
+        ' FindStringExact ignores case but not the rest of the name, so removing "Work" leaves
+        ' "Workshop" alone.
+        i = cmbRunConfigurations.FindStringExact(cmbRunConfigurations.Text)
         If i = -1 Then
         Else
             str = cmbRunConfigurations.Items(i)
@@ -431,7 +431,7 @@ A:
         If cmbKillConfiguration.Text = "Saved configurations" Then
             Exit Sub
         End If
-        i = cmbKillConfiguration.FindString(cmbKillConfiguration.Text)
+        i = cmbKillConfiguration.FindStringExact(cmbKillConfiguration.Text)
         If i = -1 Then
         Else
             str = cmbKillConfiguration.Items(i)

@@ -73,16 +73,16 @@ Public Class KillTabTests
 
     <Fact>
     Public Sub RemoveConfigDropsTheNameAndItsFileAndClearsTheTicks()
-        Dim form = StartOnKillTab("", "a.exe", "b.exe", "", "Games", "Work")
-        Dim saved = Path.Combine(Folder, "Games.cok")
-        File.WriteAllLines(saved, {"a.exe"})
-        form.cmbKillConfiguration.SelectedIndex = 0
+        Dim form = StartOnKillTab("", "a.exe", "b.exe", "", "Games2", "Games")
+        File.WriteAllLines(Path.Combine(Folder, "Games2.cok"), {"b.exe"})
+        File.WriteAllLines(Path.Combine(Folder, "Games.cok"), {"a.exe"})
+        form.cmbKillConfiguration.SelectedIndex = 1
         form.chkKillList.SetItemChecked(1, True)
 
         form.cmdRemoveKillConfig.PerformClick()
 
-        Assert.Equal({"Work"}, form.cmbKillConfiguration.Items.Cast(Of String)())
-        Assert.False(File.Exists(saved))
+        Assert.Equal({"Games2"}, form.cmbKillConfiguration.Items.Cast(Of String)())
+        Assert.Equal({Path.Combine(Folder, "Games2.cok")}, Directory.GetFiles(Folder, "*.cok"))
         Assert.Empty(Ticked(form.chkKillList))
     End Sub
 

@@ -122,16 +122,17 @@ Public Class RunTabTests
 
     <Fact>
     Public Sub RemoveConfigDropsTheNameAndItsFileAndClearsTheTicks()
-        Dim form = Start("a.txt", "b.txt", "", "", "", "Home", "Work")
+        Dim form = Start("a.txt", "b.txt", "", "", "", "Workshop", "Work")
         Dim saved = Path.Combine(Folder, "Work.con")
         File.WriteAllLines(saved, {"a.txt"})
+        File.WriteAllLines(Path.Combine(Folder, "Workshop.con"), {"b.txt"})
         form.cmbRunConfigurations.SelectedIndex = 1
         form.chkRunList.SetItemChecked(1, True)
 
         form.cmdRemoveConfig.PerformClick()
 
-        Assert.Equal({"Home"}, form.cmbRunConfigurations.Items.Cast(Of String)())
-        Assert.False(File.Exists(saved))
+        Assert.Equal({"Workshop"}, form.cmbRunConfigurations.Items.Cast(Of String)())
+        Assert.Equal({Path.Combine(Folder, "Workshop.con")}, Directory.GetFiles(Folder, "*.con"))
         Assert.Empty(Ticked(form.chkRunList))
     End Sub
 
