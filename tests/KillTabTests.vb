@@ -20,6 +20,7 @@ Public Class KillTabTests
                    Dim list = CType(dialog, Procesi).lstProcesi
                    list.SelectedIndex = list.Items.IndexOf("riapicked")
                    Raise(list, "OnDoubleClick", EventArgs.Empty)
+                   If dialog.Visible Then dialog.Close() ' not listed: the test fails, but does not hang
                End Sub)
         form.cmdOpenKill.PerformClick()
         CloseNextDialog()
