@@ -227,6 +227,7 @@ A:
             Next i
         Catch ex As Exception
             FileClose(1)
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
             Exit Sub
         End Try
         FileClose(1)
@@ -295,6 +296,8 @@ A:
                 Next i
             Catch ex As Exception
                 FileClose(1)
+                cmbRunConfigurations.Items.Remove(frmSave.txtShared.Text)
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
                 Exit Sub
             End Try
             FileClose(1)
@@ -416,6 +419,8 @@ A:
                 Next i
             Catch ex As Exception
                 FileClose(1)
+                cmbKillConfiguration.Items.Remove(frmSave.txtShared.Text)
+                MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
                 Exit Sub
             End Try
             FileClose(1)

@@ -37,12 +37,12 @@ Partial Public Class frmSave
     End Sub
 
     Private Sub frmSave_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' If the dialog is closed without a name, txtShared is still assigned and the caller sees
-        ' an empty Text.
+        ' However the dialog is closed, txtShared is assigned, so the caller reads the name typed,
+        ' or an empty Text when there is none.
         If txtName.Text = "" Then
             txtName.Text = ""
-            txtShared = txtName
         End If
+        txtShared = txtName
     End Sub
 
     Private Sub frmSave_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
