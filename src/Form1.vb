@@ -26,7 +26,7 @@ Partial Public Class Form1
 
     Private Declare Function DragAcceptFiles Lib "shell32.dll" (ByVal hwnd As IntPtr, ByVal accept As Boolean) As Long
     Private Declare Function DragQueryFile Lib "shell32.dll" (ByVal hdrop As IntPtr, ByVal ifile As Int32, ByVal fname As System.Text.StringBuilder, ByVal fnsize As Int32) As Int32
-    Private Declare Sub DragFinish Lib "Shell32.dll" (ByVal hdrop As IntPtr)
+    Private Declare Sub DragFinish Lib "shell32.dll" (ByVal hdrop As IntPtr)
 
     ''' <summary>
     ''' One instance of each dialog is reused for the life of the form.

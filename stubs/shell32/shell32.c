@@ -1,6 +1,6 @@
 /* Stand-in for the three calls Form1 makes into Windows' shell32.dll, which this machine
  * lacks: DragAcceptFiles, DragQueryFile (ANSI, as the Declare is) and DragFinish. Built as
- * libshell32.so, and as libShell32.so for the Declare that spells it "Shell32.dll".
+ * libshell32.so.
  * A drop handle is laid out as the shell lays it out: a DROPFILES header whose first field
  * is the offset of the names, each name NUL-ended, the list ended by an empty name. */
 #include <stdint.h>
