@@ -45,7 +45,7 @@ Partial Public Class Form1
     ''' With no selection SelectedIndex is -1, GetItemCheckState throws, and On Error skips
     ''' everything. Checked and Indeterminate both convert to True here.
     ''' </summary>
-    Private Sub chkRunList_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkRunList.MouseDown
+    Private Sub chkRunList_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkRunList.MouseDown
         On Error GoTo A
         Dim Chk As Boolean
         Dim Cou As Integer
