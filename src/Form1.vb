@@ -119,14 +119,14 @@ A:
     Public Sub HandleDroppedFiles(ByVal file As String)
         ' Handle dropped files,  one at a time 
         If Len(file) > 0 Then
-            LoadPicture(file)
+            AddToRunList(file)
         End If
     End Sub
 
     ''' <summary>
     ''' Returns True when the path was added and False for empty input.
     ''' </summary>
-    Public Function LoadPicture(ByVal File As String) As Boolean
+    Public Function AddToRunList(ByVal File As String) As Boolean
         If Len(File) > 0 Then
             chkRunList.Items.Add(File, False)
             Return True

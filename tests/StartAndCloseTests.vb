@@ -29,7 +29,7 @@ Public Class StartAndCloseTests
     <Fact>
     Public Sub ClosingWritesTheFourSectionsThatTheNextStartShows()
         Dim form = Start("a.txt", "", "sleep.exe", "", "KillConfig", "", "RunConfig")
-        form.LoadPicture("b.txt")
+        form.AddToRunList("b.txt")
         form.Close()
 
         Assert.Equal({"a.txt", "b.txt", "", "sleep.exe", "", "KillConfig", "", "RunConfig"}, File.ReadAllLines(IniPath))
