@@ -48,17 +48,17 @@ Partial Public Class Form1
     Private Sub chkRunList_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkRunList.MouseDown
         On Error GoTo A
         Dim Chk As Boolean
-        Dim Cou As Integer
-        Cou = chkRunList.SelectedIndex
-        Chk = chkRunList.GetItemCheckState(Cou)
+        Dim Index As Integer
+        Index = chkRunList.SelectedIndex
+        Chk = chkRunList.GetItemCheckState(Index)
         ' Only clicks within the leftmost 13 pixels toggle the check state. Clicks elsewhere just
         ' select.
         If e.X < 14 And e.X > 0 Then
             chkRunList.ClearSelected()
             If Chk Then
-                chkRunList.SetItemChecked(Cou, False)
+                chkRunList.SetItemChecked(Index, False)
             Else
-                chkRunList.SetItemChecked(Cou, True)
+                chkRunList.SetItemChecked(Index, True)
             End If
         End If
 A:
@@ -464,15 +464,15 @@ A:
     Private Sub chkKillList_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkKillList.MouseUp
         On Error GoTo A
         Dim Chk As Boolean
-        Dim Cou As Integer
-        Cou = chkKillList.SelectedIndex
-        Chk = chkKillList.GetItemCheckState(Cou)
+        Dim Index As Integer
+        Index = chkKillList.SelectedIndex
+        Chk = chkKillList.GetItemCheckState(Index)
         If e.X < 14 And e.X > 0 Then
             chkKillList.ClearSelected()
             If Chk Then
-                chkKillList.SetItemChecked(Cou, False)
+                chkKillList.SetItemChecked(Index, False)
             Else
-                chkKillList.SetItemChecked(Cou, True)
+                chkKillList.SetItemChecked(Index, True)
             End If
         End If
 A:
