@@ -506,13 +506,13 @@ A:
     End Sub
 
     Private Sub cmdKillItAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdKillItAll.Click
-        Dim i As Integer, Pid As Integer
+        Dim i As Integer
         For i = 0 To chkKillList.Items.Count - 1
             If chkKillList.GetItemCheckState(i) = CheckState.Checked Then
                 ' Quotes are stripped so each name stays one quoted taskkill argument. Shell waits
                 ' up to 2000 ms per entry, so five checked entries can block the form for up to 10
                 ' seconds.
-                Pid = Shell("taskkill /F /IM """ + Replace(CStr(chkKillList.Items(i)), """", "") + """", AppWinStyle.Hide, True, 2000)
+                Shell("taskkill /F /IM """ + Replace(CStr(chkKillList.Items(i)), """", "") + """", AppWinStyle.Hide, True, 2000)
 
             End If
         Next i
