@@ -1,6 +1,6 @@
 Imports System.IO
 
-''' <summary>Jobs 11 to 16: the Kill It All tab.</summary>
+''' <summary>The Kill It All tab.</summary>
 Public Class KillTabTests
     Inherits FormTest
 

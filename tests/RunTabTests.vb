@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Threading
 Imports System.Runtime.InteropServices
 
-''' <summary>Jobs 3 to 10: the Run It All tab.</summary>
+''' <summary>The Run It All tab.</summary>
 Public Class RunTabTests
     Inherits FormTest
 

@@ -1,6 +1,6 @@
 Imports System.IO
 
-''' <summary>Jobs 1 and 2: the start reads OProcesi.ini, closing the window writes it.</summary>
+''' <summary>The start reads OProcesi.ini, closing the window writes it.</summary>
 Public Class StartAndCloseTests
     Inherits FormTest
 
